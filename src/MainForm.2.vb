@@ -206,7 +206,7 @@ Partial Public Class MainForm
         CurrentDateAndTime = Now
         uhrzeit = Hour(CurrentDateAndTime) & ":" & Strings.Format(Minute(CurrentDateAndTime), "00")
         ' Time is H:mm with no leading zero on the hour; date is dd.MM.yyyy.
-        datum = Strings.Format(Day(CurrentDateAndTime), "00") & "." & Strings.Format(Month(CurrentDateAndTime), "00") & "." & Year(CurrentDateAndTime)
+        datum = Strings.Format(DateAndTime.Day(CurrentDateAndTime), "00") & "." & Strings.Format(Month(CurrentDateAndTime), "00") & "." & Year(CurrentDateAndTime)
         Dim webClient As New System.Net.WebClient
         Try
             infotxt = ""
@@ -225,7 +225,7 @@ Partial Public Class MainForm
             Next
 
             ' Uses the process-wide security protocol that check_account sets.
-            url = "https://data.awekas.at/eingabe_pruefung.php"
+            url = Configuration.ConfigurationManager.AppSettings("AWEKASServer") & "/eingabe_pruefung.php"
             ' The server reads fields by position, so the empty fields between semicolons must
             ' stay in this order and count.
             request = "?key=" & TextBoxAWfastlink.Text & "&val=" & TextBoxAWUser.Text & ";" & MD5StringHash(TextBoxAWpass.Text) & ";"
@@ -260,7 +260,7 @@ Partial Public Class MainForm
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
                 Dim url As String
                 Dim request As String
-                url = "https://data.awekas.at/usercheck.php"
+                url = Configuration.ConfigurationManager.AppSettings("AWEKASServer") & "/usercheck.php"
                 request = "?val=" & TextBoxAWUser.Text & ";" & MD5StringHash(TextBoxAWpass.Text) & "&key=" & TextBoxAWfastlink.Text
                 url = url & request
                 Dim htmlResult As String = webClient.DownloadString(url)

@@ -260,11 +260,11 @@ Partial Public Class MainForm
                 End If
                 ' The counters are written to the registry on every R record, as culture-formatted
                 ' strings.
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Regenticker", regenticker.ToString())
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Regen", regen.ToString())
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Regentickerstamp", regentickerstamp.ToString())
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Regenstamp", aktruntime.ToString())
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Regenrate", regenrate.ToString())
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Regenticker", regenticker.ToString())
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Regen", regen.ToString())
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Regentickerstamp", regentickerstamp.ToString())
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Regenstamp", aktruntime.ToString())
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Regenrate", regenrate.ToString())
                 TextRegen.Text = regen.ToString
                 TextRegenTime.Text = Now.ToLongTimeString
                 RegenTime = Now

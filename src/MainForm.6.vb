@@ -14,7 +14,7 @@ Partial Public Class MainForm
         Dim WSWINcheck As Integer
 
         Dim Namensbestandteil As String
-        Dim regtick As New Date
+        Dim regtick As New Date(1970, 1, 1)
         Dim pointer As Control
         Dim tmpstamp As Integer
         Dim sp As TimeZone = TimeZone.CurrentTimeZone
@@ -128,8 +128,8 @@ Partial Public Class MainForm
         ts = sp.GetUtcOffset(DateTime.Now)
         regtick = regtick.AddSeconds(regentickerstamp)
         regtick = regtick.Add(ts)
-        ' Rain, ticker and rate are restored only when the date built from the saved stamp plus
-        ' the local UTC offset equals today's date. Otherwise rain and rate start at 0 and the
+        ' Rain, ticker and rate are restored only when the date built from the saved stamp (seconds
+        ' from 1970-01-01 UTC) plus the local UTC offset equals today's date. Otherwise rain and rate start at 0 and the
         ' rain text boxes are left untouched.
         If regtick.ToShortDateString = Today.ToShortDateString Then
 
@@ -257,7 +257,7 @@ Partial Public Class MainForm
             ComboTransmitter1.SelectedIndex = trans
             If trans > 0 Then
                 ' Each transmitter slot with a nonzero selection adds its own bit to transmitters:
-                ' slot 1 adds 1, slot 2 adds 2, slot 3 adds 4, up to slot 7 adding 64. For
+                ' slot 1 adds 1, slot 2 adds 2, slot 3 adds 4, up to slot 8 adding 128. For
                 ' example, slots 1 and 3 in use give 1 + 4 = 5.
                 transmitters += 1
             End If
@@ -344,7 +344,7 @@ Partial Public Class MainForm
             End If
             ComboTransmitter8.SelectedIndex = trans
             If trans > 0 Then
-                transmitters += 0
+                transmitters += 128
             End If
         Catch ex As Exception
         End Try

@@ -31,37 +31,37 @@ Partial Public Class MainForm
                 EncryptedPassword = Crypto.Encrypt(TextBoxAWpass.Text, txtPassword)
 
                 ' Anwendungseinstellungen in den Registy schreiben
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "COM", ComboCOM.Text)
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Hoehe", TextBoxStatHoehe.Text)
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "LdKorr", TextBoxLufdkorr.Text)
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "TempKorr", TextBoxTempkorr.Text)
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "FunkBB", funkBB)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "COM", ComboCOM.Text)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Hoehe", TextBoxStatHoehe.Text)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "LdKorr", TextBoxLufdkorr.Text)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "TempKorr", TextBoxTempkorr.Text)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "FunkBB", funkBB)
                 ' Combo positions are stored as their index in text form; nothing selected gives
                 ' "-1".
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "FunkRF", CStr(ComboRFEmpf.SelectedIndex()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "FunkModus", CStr(ComboRFModus.SelectedIndex()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Trans1", CStr(ComboTransmitter1.SelectedIndex()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Trans2", CStr(ComboTransmitter2.SelectedIndex()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Trans3", CStr(ComboTransmitter3.SelectedIndex()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Trans4", CStr(ComboTransmitter4.SelectedIndex()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Trans5", CStr(ComboTransmitter5.SelectedIndex()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Trans6", CStr(ComboTransmitter6.SelectedIndex()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Trans7", CStr(ComboTransmitter7.SelectedIndex()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Trans8", CStr(ComboTransmitter8.SelectedIndex()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "AWEKASuser", TextBoxAWUser.Text)
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "AWEKASpass", EncryptedPassword)
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "AWEKASfastlink", TextBoxAWfastlink.Text)
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "Debug", CStr(CheckBoxDebug.Checked()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "DebugPath", TextBoxDebugPath.Text)
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "WSWINactive", CStr(CheckBoxWSWINactive.Checked()))
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "WSWINExportPath", TextBoxWSWINExportpfad.Text)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "FunkRF", CStr(ComboRFEmpf.SelectedIndex()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "FunkModus", CStr(ComboRFModus.SelectedIndex()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Trans1", CStr(ComboTransmitter1.SelectedIndex()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Trans2", CStr(ComboTransmitter2.SelectedIndex()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Trans3", CStr(ComboTransmitter3.SelectedIndex()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Trans4", CStr(ComboTransmitter4.SelectedIndex()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Trans5", CStr(ComboTransmitter5.SelectedIndex()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Trans6", CStr(ComboTransmitter6.SelectedIndex()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Trans7", CStr(ComboTransmitter7.SelectedIndex()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Trans8", CStr(ComboTransmitter8.SelectedIndex()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "AWEKASuser", TextBoxAWUser.Text)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "AWEKASpass", EncryptedPassword)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "AWEKASfastlink", TextBoxAWfastlink.Text)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "Debug", CStr(CheckBoxDebug.Checked()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "DebugPath", TextBoxDebugPath.Text)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "WSWINactive", CStr(CheckBoxWSWINactive.Checked()))
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "WSWINExportPath", TextBoxWSWINExportpfad.Text)
 
                 For i As Integer = 1 To 18
                     valuek = "WSWIN" & i
                     ' Each of the 18 slot combos is found by name, searching nested containers;
                     ' its SelectedValue, not its index, is stored.
                     value = CType(CType(Controls.Find("ComboBoxWSWIN" & i, True).FirstOrDefault, ComboBox).SelectedValue, Integer)
-                    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", valuek, CStr(value))
+                    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", valuek, CStr(value))
                 Next
 
                 index = 0
@@ -70,12 +70,12 @@ Partial Public Class MainForm
                     ' Stored as "SensorSort;SensorName" under ZusatzSensor-0, ZusatzSensor-1 and
                     ' so on, in list order.
                     valueZusatz = s.SensorSort & ";" & s.SensorName
-                    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "ZusatzSensor-" & index, valueZusatz)
+                    My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "ZusatzSensor-" & index, valueZusatz)
                     index += 1
                 Next
 
-                ' Write RENNOVAN Bodensensor ID
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\RENNOVAN\Stickbridge", "RENNOVANBodenSensor", ComboBoxAWBodens.SelectedValue)
+                ' Write AWEKAS Bodensensor ID
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", "AWEKASBodenSensor", ComboBoxAWBodens.SelectedValue)
             End If
 
         Catch
@@ -397,10 +397,10 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub CheckBoxWSWINactive_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxWSWINactive.CheckedChanged
-        ' Export can stay on only with a path longer than one character and RENNOVANStatus set;
-        ' otherwise the box is cleared. Clearing it raises this handler again, which takes the
-        ' same branch with nothing left to change.
-        If TextBoxWSWINExportpfad.Text.Length > 1 And CheckBoxWSWINactive.Checked() And RENNOVANStatus Then
+        ' Export can stay on only with a path longer than one character and AWEKASStatus set (the
+        ' account not refused); otherwise the box is cleared. Clearing it raises this handler
+        ' again, which takes the same branch with nothing left to change.
+        If TextBoxWSWINExportpfad.Text.Length > 1 And CheckBoxWSWINactive.Checked() And AWEKASStatus Then
             saveRegistry()
         Else
             CheckBoxWSWINactive.Checked = False

@@ -16,6 +16,9 @@ Partial Public Class MainForm
 
 #Region "Strukturen definieren"
 
+    Delegate Sub SerialPortWatcherAssistDelegate()
+    Delegate Sub MyDelegate()
+
 #End Region
 
 #Region "Variablen"

@@ -1,0 +1,64 @@
+Imports System.Reflection
+Imports Stickbridge2
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts MainForm as the program does (shown, loaded, registry read), lets its events and timers
+''' run, and reaches its private members by name.
+''' </summary>
+Public Module Harness
+    Public Const Key As String = "HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge"
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Public Sub ClearRegistry()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\AWEKAS", False)
+    End Sub
+
+    Public Function Start() As MainForm
+        Dim f As New MainForm()
+        f.Show()
+        Pump(300)
+        Return f
+    End Function
+
+    Public Sub Pump(ByVal ms As Integer)
+        Dim until As Date = Now.AddMilliseconds(ms)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While Now < until
+    End Sub
+
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal ms As Integer = 10000) As Boolean
+        Dim until As Date = Now.AddMilliseconds(ms)
+        Do Until condition()
+            If Now > until Then Return False
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+
+    Public Function Ctl(Of T As Control)(ByVal f As MainForm, ByVal name As String) As T
+        Return CType(f.Controls.Find(name, True).First(), T)
+    End Function
+
+    Public Function Invoke(ByVal f As MainForm, ByVal name As String, ParamArray args As Object()) As Object
+        Return GetType(MainForm).GetMethod(name, Flags).Invoke(f, args)
+    End Function
+
+    Public Sub Handler(ByVal f As MainForm, ByVal name As String)
+        Invoke(f, name, f, EventArgs.Empty)
+    End Sub
+
+    Public Function Field(ByVal f As MainForm, ByVal name As String) As Object
+        Dim fi As FieldInfo = GetType(MainForm).GetField(name, Flags)
+        If fi IsNot Nothing Then Return fi.GetValue(f)
+        Return GetType(MainForm).GetProperty(name, Flags).GetValue(f)
+    End Function
+
+    Public Sub SetField(ByVal f As MainForm, ByVal name As String, ByVal value As Object)
+        GetType(MainForm).GetField(name, Flags).SetValue(f, value)
+    End Sub
+End Module
