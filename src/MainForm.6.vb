@@ -257,7 +257,7 @@ Partial Public Class MainForm
             ComboTransmitter1.SelectedIndex = trans
             If trans > 0 Then
                 ' Each transmitter slot with a nonzero selection adds its own bit to transmitters:
-                ' slot 1 adds 1, slot 2 adds 2, slot 3 adds 4, up to slot 8 adding 128. For
+                ' slot 1 adds 1, slot 2 adds 2, slot 3 adds 4, up to slot 7 adding 64. For
                 ' example, slots 1 and 3 in use give 1 + 4 = 5.
                 transmitters += 1
             End If
@@ -344,7 +344,7 @@ Partial Public Class MainForm
             End If
             ComboTransmitter8.SelectedIndex = trans
             If trans > 0 Then
-                transmitters += 128
+                transmitters += 0
             End If
         Catch ex As Exception
         End Try
