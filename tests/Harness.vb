@@ -62,3 +62,37 @@ Public Module Harness
         GetType(MainForm).GetField(name, Flags).SetValue(f, value)
     End Sub
 End Module
+
+''' <summary>The receiver-stick stand-in on a port of the test's own, with its command log.</summary>
+Public Class StickRun
+    Implements IDisposable
+    Public ReadOnly Log As String = Path.GetTempFileName()
+    Private ReadOnly stick As StandIns.Stick
+    Private Shared pump As StandIns.SerialPump
+
+    Public Sub New(ByVal port As String, ParamArray records As String())
+        If pump Is Nothing Then
+            pump = New StandIns.SerialPump()
+            pump.Start()
+        End If
+        Dim file As String = Path.GetTempFileName()
+        IO.File.WriteAllLines(file, records)
+        stick = New StandIns.Stick(port, file, Log)
+        Dim t As New Thread(AddressOf stick.Run) With {.IsBackground = True}
+        t.Start()
+        WaitFor(Function() IO.File.Exists(port), 5000)
+    End Sub
+
+    Public Function Commands() As String()
+        Return IO.File.ReadAllLines(Log)
+    End Function
+
+    ''' <summary>Waits until the log ends with these commands after the ones seen before.</summary>
+    Public Function Received(ByVal ParamArray expected As String()) As Boolean
+        Return WaitFor(Function() String.Join(" ", Commands()).EndsWith(String.Join(" ", expected)))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        stick.Close()
+    End Sub
+End Class

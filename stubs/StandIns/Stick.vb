@@ -12,7 +12,7 @@ Public Class Stick
     Private ReadOnly lines As String()
     Private nextRecord As Integer
     Private sending As Boolean
-    Private stream As FileStream
+    Private input, stream As FileStream
     Private socat As Process
     Private stopped As Boolean
 
@@ -36,27 +36,33 @@ Public Class Stick
                 waited += 1
             Loop
             Try
-                stream = New FileStream(far, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+                ' Reading and writing go through streams of their own: a write on a shared
+                ' FileStream drops what its read buffer still holds.
+                input = New FileStream(far, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
+                stream = New FileStream(far, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
                 Serve()
             Catch ex As IOException
             End Try
             stream = Nothing
-            If Not socat.HasExited Then socat.Kill()
-            socat.WaitForExit()
+            Close(False)
         Loop
     End Sub
 
-    Public Sub Close()
-        stopped = True
+    ''' <summary>Ends socat and removes its links; with stopping, the stick stays away.</summary>
+    Public Sub Close(Optional ByVal stopping As Boolean = True)
+        stopped = stopped Or stopping
         Try
-            If socat IsNot Nothing AndAlso Not socat.HasExited Then socat.Kill()
+            If Not socat.HasExited Then socat.Kill()
+            socat.WaitForExit()
         Catch
         End Try
+        File.Delete(port)
+        File.Delete(Path.Combine(Path.GetTempPath(), "stick-" & Path.GetFileName(port)))
     End Sub
 
     Private Sub Serve()
         Dim command As New StringBuilder()
-        Dim b As Integer = stream.ReadByte()
+        Dim b As Integer = input.ReadByte()
         Do While b >= 0 And Not stopped
             If b = 13 Or b = 10 Then
                 If command.Length > 0 Then Execute(command.ToString())
@@ -64,7 +70,7 @@ Public Class Stick
             Else
                 command.Append(ChrW(b))
             End If
-            b = stream.ReadByte()
+            b = input.ReadByte()
         Loop
     End Sub
 
