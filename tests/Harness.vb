@@ -96,3 +96,20 @@ Public Class StickRun
         stick.Close()
     End Sub
 End Class
+
+''' <summary>The AWEKAS stand-in at the address of the tests' App.config, with its uploads file.</summary>
+Public Class AwekasRun
+    Implements IDisposable
+    Public ReadOnly Uploads As String = Path.GetTempFileName()
+    Private ReadOnly server As StandIns.Awekas
+
+    Public Sub New(ByVal user As String, ByVal password As String, ByVal fastlink As String)
+        server = New StandIns.Awekas(18089, user, password, fastlink, Uploads)
+        Dim t As New Thread(AddressOf server.Run) With {.IsBackground = True}
+        t.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        server.Close()
+    End Sub
+End Class
