@@ -12,7 +12,7 @@ dotnet build stubs/StandIns -nologo -v q
 S=$PWD/stubs/StandIns/bin/Debug/net48
 mkdir -p run
 sed "s#https://data.awekas.at#http://127.0.0.1:$AW#" src/bin/Debug/net48/Stickbridge2.exe.config > run/Stickbridge2.exe.config
-trap 'kill $(jobs -p) 2>/dev/null' EXIT
+trap 'kill $(jobs -p) 2>/dev/null; pkill -f "socat pty,raw,echo=0,link=$PORT "' EXIT
 mono $S/StandIns.exe awekas $AW "${AWEKAS_USER:-demo}" "${AWEKAS_PASSWORD:-demo}" "${AWEKAS_FASTLINK:-demokey}" run/uploads.txt &
 mono $S/StandIns.exe stick "$PORT" "$RECORDS" run/stick.log &
 if [ -z "$DISPLAY" ]; then
@@ -20,4 +20,4 @@ if [ -z "$DISPLAY" ]; then
     export DISPLAY=:99
     echo "Display :99 (screenshot: DISPLAY=:99 import -window root shot.png)"
 fi
-LANG=de_DE.UTF-8 MONO_IOMAP=all LD_PRELOAD=$S/ptyshim.so mono $S/StandIns.exe launch src/bin/Debug/net48/Stickbridge2.exe run/Stickbridge2.exe.config
+FONTCONFIG_FILE=$PWD/stubs/fonts.conf LANG=de_DE.UTF-8 MONO_IOMAP=all LD_PRELOAD=$S/ptyshim.so mono $S/StandIns.exe launch src/bin/Debug/net48/Stickbridge2.exe run/Stickbridge2.exe.config
