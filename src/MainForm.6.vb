@@ -257,8 +257,10 @@ Partial Public Class MainForm
             ComboTransmitter1.SelectedIndex = trans
             If trans > 0 Then
                 ' Each transmitter slot with a nonzero selection adds its own bit to transmitters:
-                ' slot 1 adds 1, slot 2 adds 2, slot 3 adds 4, up to slot 7 adding 64. For
-                ' example, slots 1 and 3 in use give 1 + 4 = 5.
+                ' slot 1 adds 1, slot 2 adds 2, slot 3 adds 4, up to slot 7 adding 64. Setting
+                ' SelectedIndex also raises SelectedIndexChanged, whose setTransmitter counts all
+                ' slots again, so the mask is whole once slot 8 is set (slots 1 and 3 in use give
+                ' 1 + 4 = 5); slot 8 therefore adds nothing here.
                 transmitters += 1
             End If
         Catch ex As Exception
