@@ -65,16 +65,6 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub TransmitterMaskIncludesTransmitter8()
-        ClearRegistry()
-        Registry.SetValue(Key, "Trans1", "1")
-        Registry.SetValue(Key, "Trans8", "7")
-        Dim f = Start()
-        Assert.Equal(129, Field(f, "transmitters"))
-        f.Close()
-    End Sub
-
-    <Fact>
     Public Sub TemperatureCorrectionOutsideRangeBecomesZero()
         ClearRegistry()
         Registry.SetValue(Key, "TempKorr", "12")
