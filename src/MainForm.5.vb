@@ -262,6 +262,7 @@ Partial Public Class MainForm
 	
 	Private Sub setRFModus
 		Dim rfM As Integer = ComboRFModus.SelectedIndex
+		funkModus = rfM
 		Try
 			com1.Write("m" & rfM & Chr(13))
 		Catch ex As Exception

@@ -161,7 +161,7 @@ Partial Public Class MainForm
         ' RF Empfangsdistanz eintellen
         MeteoRFwert = (16 - RFwert) * 10 + 50
 
-        MeteoRFwert = MeteoRFwert
+        funkRF = "x" & MeteoRFwert
         saveRegistry()
         If com1 IsNot Nothing Then com1.Write("x" & MeteoRFwert & vbCr)
 

@@ -30,7 +30,7 @@ Public Class LinkTests
                 Assert.True(stick.Received("t7"), String.Join(" ", stick.Commands()))
 
                 Invoke(f, "WatchDogTick", f, EventArgs.Empty)
-                Assert.True(stick.Received("r", "o1", "m0", "t7", "f1", "b0", "x180", "o1", "m0", "t7", "f1", "b0", "x180"), String.Join(" ", stick.Commands()))
+                Assert.True(stick.Received("r", "o1", "m1", "t7", "f1", "b0", "x210", "o1", "m1", "t7", "f1", "b0", "x210"), String.Join(" ", stick.Commands()))
             Finally
                 f.Close()
             End Try
