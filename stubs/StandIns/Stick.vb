@@ -8,17 +8,17 @@ Imports System.Diagnostics
 Imports System.Text
 
 Public Class Stick
-    Private ReadOnly port, records, logFile As String
+    Private ReadOnly port, far, logFile As String
     Private ReadOnly lines As String()
     Private nextRecord As Integer
     Private sending As Boolean
-    Private input, stream As FileStream
+    Private stream As FileStream
     Private socat As Process
     Private stopped As Boolean
 
     Public Sub New(ByVal port As String, ByVal records As String, ByVal logFile As String)
         Me.port = port
-        Me.records = records
+        far = Path.Combine(Path.GetTempPath(), "stick-" & Path.GetFileName(port))
         Me.logFile = logFile
         lines = File.ReadAllLines(records).Where(Function(l) l.Trim() <> "" AndAlso Not l.StartsWith("#")).ToArray()
     End Sub
@@ -28,7 +28,6 @@ Public Class Stick
         Dim sender As New Thread(AddressOf SendRecords) With {.IsBackground = True}
         sender.Start()
         Do Until stopped
-            Dim far As String = Path.Combine(Path.GetTempPath(), "stick-" & Path.GetFileName(port))
             socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & port & " pty,raw,echo=0,link=" & far) With {.UseShellExecute = False})
             Dim waited As Integer = 0
             Do Until File.Exists(far) And File.Exists(port) Or waited > 100
@@ -38,12 +37,17 @@ Public Class Stick
             Try
                 ' Reading and writing go through streams of their own: a write on a shared
                 ' FileStream drops what its read buffer still holds.
-                input = New FileStream(far, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
-                stream = New FileStream(far, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
-                Serve()
+                Using input As New FileStream(far, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1),
+                      output As New FileStream(far, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+                    stream = output
+                    Try
+                        Serve(input)
+                    Finally
+                        stream = Nothing
+                    End Try
+                End Using
             Catch ex As IOException
             End Try
-            stream = Nothing
             Close(False)
         Loop
     End Sub
@@ -57,10 +61,10 @@ Public Class Stick
         Catch
         End Try
         File.Delete(port)
-        File.Delete(Path.Combine(Path.GetTempPath(), "stick-" & Path.GetFileName(port)))
+        File.Delete(far)
     End Sub
 
-    Private Sub Serve()
+    Private Sub Serve(ByVal input As FileStream)
         Dim command As New StringBuilder()
         Dim b As Integer = input.ReadByte()
         Do While b >= 0 And Not stopped
@@ -105,7 +109,8 @@ Public Class Stick
                 s.Flush()
             End SyncLock
             Return True
-        Catch ex As IOException
+        Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is ObjectDisposedException
+            ' The port went away (or was just closed) between taking the stream and writing.
             Return False
         End Try
     End Function
