@@ -129,8 +129,8 @@ Partial Public Class MainForm
         regtick = regtick.AddSeconds(regentickerstamp)
         regtick = regtick.Add(ts)
         ' Rain, ticker and rate are restored only when the date built from the saved stamp (seconds
-        ' from 1970-01-01 UTC) plus the local UTC offset equals today's date. Otherwise rain and rate start at 0 and the
-        ' rain text boxes are left untouched.
+        ' from 1970-01-01 UTC) plus the local UTC offset equals today's date. Otherwise rain and
+        ' rate start at 0 and the rain text boxes are left untouched.
         If regtick.ToShortDateString = Today.ToShortDateString Then
 
             Try
