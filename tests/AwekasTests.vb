@@ -6,9 +6,7 @@ Public Class AwekasTests
         Registry.SetValue(Key, "AWEKASuser", user)
         Registry.SetValue(Key, "AWEKASpass", Stickbridge2.Crypto.Encrypt(password, "YOUR_PASSWORD_KEY"))
         Registry.SetValue(Key, "AWEKASfastlink", fastlink)
-        For i = 1 To 8
-            Registry.SetValue(Key, "Trans" & i, If(i = 1 Or i = 4 Or i = 6, CStr(i), "0"))
-        Next
+        SaveTransmitters(1, 0, 0, 4, 0, 6, 0, 0)
     End Sub
 
     Private Shared ReadOnly Pictures As New Resources.ResourceManager("Stickbridge2.Resources", GetType(Stickbridge2.MainForm).Assembly)

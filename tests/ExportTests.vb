@@ -4,9 +4,7 @@ Public Class ExportTests
     <Fact>
     Public Sub Job9_ExportAppendsRowsUnderOneHeader()
         ClearRegistry()
-        For i = 1 To 8
-            Registry.SetValue(Key, "Trans" & i, If(i = 1 Or i = 4, CStr(i), "0"))
-        Next
+        SaveTransmitters(1, 0, 0, 4, 0, 0, 0, 0)
         Dim dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         Dim f = Start()

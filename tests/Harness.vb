@@ -15,6 +15,13 @@ Public Module Harness
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\AWEKAS", False)
     End Sub
 
+    ''' <summary>Saves the kind chosen for transmitters 1 to 8, as saveRegistry does.</summary>
+    Public Sub SaveTransmitters(ParamArray kinds As Integer())
+        For i = 1 To 8
+            Microsoft.Win32.Registry.SetValue(Key, "Trans" & i, CStr(kinds(i - 1)))
+        Next
+    End Sub
+
     Public Function Start() As MainForm
         Dim f As New MainForm()
         f.Show()

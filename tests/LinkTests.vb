@@ -9,9 +9,7 @@ Public Class LinkTests
         Registry.SetValue(Key, "FunkBB", "b2")
         Registry.SetValue(Key, "FunkRF", "3")
         Registry.SetValue(Key, "FunkModus", "0")
-        For i = 1 To 8
-            Registry.SetValue(Key, "Trans" & i, If(i = 1 Or i = 3, CStr(i), "0"))
-        Next
+        SaveTransmitters(1, 0, 3, 0, 0, 0, 0, 0)
         Using stick As New StickRun("/dev/ttyUSB7", "B 21.4 1002.35 100")
             Dim f = Start()
             Try

@@ -3,9 +3,7 @@ Imports Microsoft.Win32
 Public Class ReadingTests
     Private Shared Function StartWith(ParamArray kinds As Integer()) As Stickbridge2.MainForm
         ClearRegistry()
-        For i = 1 To 8
-            Registry.SetValue(Key, "Trans" & i, CStr(kinds(i - 1)))
-        Next
+        SaveTransmitters(kinds)
         Registry.SetValue(Key, "Hoehe", "100")
         Return Start()
     End Function
