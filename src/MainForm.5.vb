@@ -111,6 +111,11 @@ Partial Public Class MainForm
 			End If
 		Next
 		TextBoxGust.Text = max.ToString
+		If gust.Count = 0 Then
+			TextBoxGustdir.Text = ""
+			TextGustTime.Text = ""
+			Exit Sub
+		End If
 		TextBoxGustdir.Text = gustdir.Item(index).ToString
 		TextGustTime.Text = gustdate.Item(index).ToLongTimeString
 	End Sub

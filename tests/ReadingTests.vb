@@ -103,6 +103,11 @@ Public Class ReadingTests
         Invoke(f, "Timer1Tick", f, EventArgs.Empty)
         Assert.Equal({"18", "200"}, {Text(f, "TextBoxGust"), Text(f, "TextBoxGustdir")})
         Assert.Equal(2, CType(Field(f, "gust"), ArrayList).Count)
+        Dim dates = CType(Field(f, "gustdate"), ArrayList)
+        dates(0) = Now.AddMinutes(-6)
+        dates(1) = Now.AddMinutes(-6)
+        Invoke(f, "Timer1Tick", f, EventArgs.Empty)
+        Assert.Equal({"0", "", ""}, {Text(f, "TextBoxGust"), Text(f, "TextBoxGustdir"), Text(f, "TextGustTime")})
         f.Close()
     End Sub
 
