@@ -1,7 +1,5 @@
 Public Class InfoLinkTests
-    ' Debian's Mono 6.8 finds xdg-open for Process.Start of an address but never runs it (it throws
-    ' "Cannot find the specified file"), so no opener can be reached under it.
-    <Fact(Skip:="Mono 6.8 does not run the opener for Process.Start of an address")>
+    <Fact>
     Public Sub Job11_LinkClickHandsForumAddressToOpener()
         ' An opener of the test's own on PATH writes down what it was given.
         Dim dir As String = Path.Combine(Path.GetTempPath(), "opener" & Guid.NewGuid().ToString("N"))
@@ -16,6 +14,7 @@ Public Class InfoLinkTests
             Invoke(f, "LinkLabelInfo1_LinkClicked", link, New LinkLabelLinkClickedEventArgs(link.Links(0)))
             Assert.True(WaitFor(Function() File.Exists(seen) AndAlso File.ReadAllText(seen) <> "", 5000))
             Assert.Equal("https://www.rennovan.at/for2/index.php?thread/16113-rennovan-stickbridge/", File.ReadAllText(seen).Trim())
+            Assert.True(f.Visible)
         Finally
             f.Close()
         End Try
