@@ -83,8 +83,8 @@ Public Class AwekasTests
             Dim send = CType(Field(f, "TimerSend"), Timers.Timer)
             Assert.True(send.Enabled)
             send.Interval = 1000
-            Assert.True(WaitFor(Function() File.ReadAllLines(server.Uploads).Length >= 2))
-            Dim fields = File.ReadAllLines(server.Uploads)(0).Split(";"c)
+            Assert.True(WaitFor(Function() SharedLines(server.Uploads).Length >= 2))
+            Dim fields = SharedLines(server.Uploads)(0).Split(";"c)
             Assert.Equal({"hans", Invoke(f, "MD5StringHash", "geheim")}, fields.Take(2))
             Assert.Equal(Now.ToString("dd.MM.yyyy"), fields(2))
             Assert.Equal({"5,4", "82", Ctl(Of TextBox)(f, "TextLuftdRel").Text, "0", "11,5", "225"}, fields.Skip(4).Take(6))

@@ -47,6 +47,14 @@ Public Module Harness
         Return True
     End Function
 
+    ''' <summary>Reads the lines of a file that a stand-in appends to. Mono checks file sharing
+    ''' within the process: a reader that shares only reading makes the stand-in's append fail.</summary>
+    Public Function SharedLines(ByVal file As String) As String()
+        Using reader As New StreamReader(New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Return reader.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        End Using
+    End Function
+
     Public Function Ctl(Of T As Control)(ByVal f As MainForm, ByVal name As String) As T
         Return CType(f.Controls.Find(name, True).First(), T)
     End Function
@@ -91,7 +99,7 @@ Public Class StickRun
     End Sub
 
     Public Function Commands() As String()
-        Return IO.File.ReadAllLines(Log)
+        Return SharedLines(Log)
     End Function
 
     ''' <summary>Waits until the log ends with these commands after the ones seen before.</summary>

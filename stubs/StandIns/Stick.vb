@@ -15,6 +15,7 @@ Public Class Stick
     Private stream As FileStream
     Private socat As Process
     Private stopped As Boolean
+    Private ReadOnly gate As New Object()
 
     Public Sub New(ByVal port As String, ByVal records As String, ByVal logFile As String)
         Me.port = port
@@ -27,8 +28,12 @@ Public Class Stick
     Public Sub Run()
         Dim sender As New Thread(AddressOf SendRecords) With {.IsBackground = True}
         sender.Start()
-        Do Until stopped
-            socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & port & " pty,raw,echo=0,link=" & far) With {.UseShellExecute = False})
+        Do
+            ' Close takes the same lock, so no socat is started once it has stopped the stick.
+            SyncLock gate
+                If stopped Then Exit Do
+                socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & port & " pty,raw,echo=0,link=" & far) With {.UseShellExecute = False})
+            End SyncLock
             Dim waited As Integer = 0
             Do Until File.Exists(far) And File.Exists(port) Or waited > 100
                 Thread.Sleep(50)
@@ -54,12 +59,14 @@ Public Class Stick
 
     ''' <summary>Ends socat and removes its links; with stopping, the stick stays away.</summary>
     Public Sub Close(Optional ByVal stopping As Boolean = True)
-        stopped = stopped Or stopping
-        Try
-            If Not socat.HasExited Then socat.Kill()
-            socat.WaitForExit()
-        Catch
-        End Try
+        SyncLock gate
+            stopped = stopped Or stopping
+            Try
+                If Not socat.HasExited Then socat.Kill()
+                socat.WaitForExit()
+            Catch
+            End Try
+        End SyncLock
         File.Delete(port)
         File.Delete(far)
     End Sub
