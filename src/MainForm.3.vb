@@ -119,6 +119,8 @@ Partial Public Class MainForm
                 End Try
                 If TextTempA.Text <> "" Then
                     TempSensorc = Convert.ToDouble(TextTempA.Text)
+                Else
+                    TempSensorc = objektTemp
                 End If
                 ppa_Kofaktor = 9.80665      'Erdbeschleunigung
                 gradient_lufttemp = 0.0065  'Temperaturgradient der Lufttemperatur (negativ über einer ideal ausgeglichenen Erdoberfläche)
@@ -131,12 +133,12 @@ Partial Public Class MainForm
                 If p0 > 800 Then
                     ' Vapour pressure from hum. For example, with 50 % at 20 °C: 0.5 * 6.11213 *
                     ' exp(350.09 / 261.2) ≈ 11.7 hPa. Until a T record sets hum, this term is 0.
-                    pluft = (rel_luftfeuchte * so_steam_vap1) * Math.Exp((17.5043 * objektTemp) / (241.2 + objektTemp))       'pluft = absolute Luftfeuchtedruck?
-                    ' The formula uses wert1 from the B record as the temperature, not the outdoor
-                    ' value. For example, with p0 1000, height 100 m, 20 °C and hum 0: 980.665 /
-                    ' (287.06 * 293.475) ≈ 0.01164, and exp gives ≈ 1.01171, so the result is
-                    ' 1011.7 plus lufdkorr.
-                    luftdwert = Math.Round(p0 * Math.Exp(ppa_Kofaktor * statHoehe / (molmasse_trockenluft * (objektTemp + lufttemp + mol_gaskonst * pluft + gradient_lufttemp * statHoehe / 2))) + lufdkorr, 1)
+                    pluft = (rel_luftfeuchte * so_steam_vap1) * Math.Exp((17.5043 * TempSensorc) / (241.2 + TempSensorc))       'pluft = absolute Luftfeuchtedruck?
+                    ' The formula uses the outdoor temperature, or wert1 from the B record until a T
+                    ' record has set it. For example, with p0 1000, height 100 m, 20 °C and hum 0:
+                    ' 980.665 / (287.06 * 293.475) ≈ 0.01164, and exp gives ≈ 1.01171, so the result
+                    ' is 1011.7 plus lufdkorr.
+                    luftdwert = Math.Round(p0 * Math.Exp(ppa_Kofaktor * statHoehe / (molmasse_trockenluft * (TempSensorc + lufttemp + mol_gaskonst * pluft + gradient_lufttemp * statHoehe / 2))) + lufdkorr, 1)
                     TextLuftdRel.Text = luftdwert.ToString
                 End If
             End If

@@ -25,7 +25,7 @@ Public Class ReadingTests
             Ctl(Of TabControl)(f, "TabControl1").SelectedIndex = 1
             Ctl(Of TextBox)(f, "TextBoxTempkorr").Text = "1,5"
             Feed(f, "T 1 5.4 0 -65", "B 20.0 1000.00 100", "W 1 5 225 -64", "R 1 120 -66", "R 1 125 -66", "S 1 350 -60", "U 1 2.5 -61", "T 2 30 50 -60")
-            Assert.Equal({"21,5", "1000", "1011,7"}, {Text(f, "TextTempI"), Text(f, "TextLuftd"), Text(f, "TextLuftdRel")})
+            Assert.Equal({"21,5", "1000", "1012,3"}, {Text(f, "TextTempI"), Text(f, "TextLuftd"), Text(f, "TextLuftdRel")})
             Assert.Equal({"5,4", "0", "-65"}, {Text(f, "TextTempA"), Text(f, "TextHumA"), Text(f, "TextRFAussen")})
             Assert.Equal({"18", "225", "-64"}, {Text(f, "TextWind"), Text(f, "TextRicht"), Text(f, "TextRFWind")})
             Assert.Equal({"1", "-66"}, {Text(f, "TextRegen"), Text(f, "TextRFRegen")})
