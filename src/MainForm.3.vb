@@ -32,28 +32,28 @@ Partial Public Class MainForm
             Dim transid As Integer
             Try
                 ' The fields are parsed with CDec under the current culture, so the dot is swapped
-                ' for a comma to read the receiver's "12.3" as 12,3. A missing or unparsable field
-                ' falls into the Catch and becomes 0, so short lines still reach the record checks
-                ' below.
-                tmpArray(1) = tmpArray(1).replace(".", ",")
+                ' for its decimal separator to read the receiver's "12.3" as 12.3. A missing or
+                ' unparsable field falls into the Catch and becomes 0, so short lines still reach
+                ' the record checks below.
+                tmpArray(1) = tmpArray(1).replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
                 wert1 = CDec(tmpArray(1))
             Catch
                 wert1 = 0
             End Try
             Try
-                tmpArray(2) = tmpArray(2).replace(".", ",")
+                tmpArray(2) = tmpArray(2).replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
                 wert2 = CDec(tmpArray(2))
             Catch
                 wert2 = 0
             End Try
             Try
-                tmpArray(3) = tmpArray(3).replace(".", ",")
+                tmpArray(3) = tmpArray(3).replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
                 wert3 = CDec(tmpArray(3))
             Catch
                 wert3 = 0
             End Try
             Try
-                tmpArray(4) = tmpArray(4).replace(".", ",")
+                tmpArray(4) = tmpArray(4).replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
                 wert4 = CDec(tmpArray(4))
             Catch
                 wert4 = 0

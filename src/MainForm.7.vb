@@ -99,18 +99,18 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub TextBoxLufdkorr_LostFocus(sender As Object, e As EventArgs) Handles TextBoxLufdkorr.LostFocus
-        ' Decimal dots become commas, so the value is stored and later parsed in decimal-comma
-        ' form.
-        TextBoxLufdkorr.Text = TextBoxLufdkorr.Text.Replace(".", ",")
+        ' Decimal dots become the culture's decimal separator, so the value is stored and later
+        ' parsed in that form.
+        TextBoxLufdkorr.Text = TextBoxLufdkorr.Text.Replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
         saveRegistry()
 
     End Sub
 
     Private Sub TextBoxTempkorr_LostFocus(sender As Object, e As EventArgs) Handles TextBoxTempkorr.LostFocus
-        TextBoxTempkorr.Text = TextBoxTempkorr.Text.Replace(".", ",")
+        TextBoxTempkorr.Text = TextBoxTempkorr.Text.Replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
         If String.IsNullOrEmpty(TextBoxTempkorr.Text) Then
             TextBoxTempkorr.Text = "0"
-        ElseIf CType(TextBoxTempkorr.Text, Double) > 10 Or CType(TextBoxTempkorr.Text, Double) < -10 Then
+        ElseIf Not IsNumeric(TextBoxTempkorr.Text) OrElse CType(TextBoxTempkorr.Text, Double) > 10 OrElse CType(TextBoxTempkorr.Text, Double) < -10 Then
             TextBoxTempkorr.Text = "0"
         End If
         saveRegistry()
@@ -118,7 +118,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub TextBoxStatHoehe_LostFocus(sender As Object, e As EventArgs) Handles TextBoxStatHoehe.LostFocus
-        TextBoxStatHoehe.Text = TextBoxStatHoehe.Text.Replace(".", ",")
+        TextBoxStatHoehe.Text = TextBoxStatHoehe.Text.Replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
         saveRegistry()
 
     End Sub
@@ -241,9 +241,9 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub TextRegen_TextChanged(sender As Object, e As EventArgs) Handles TextRegen.TextChanged
-        ' Setting Text here raises TextChanged once more; the second pass finds no dot, leaves
-        ' Text unchanged and stops. If the text does not parse, regen keeps its previous value.
-        TextRegen.Text = TextRegen.Text.Replace(".", ",")
+        ' Setting a changed Text here raises TextChanged once more; the second pass leaves Text
+        ' unchanged and stops. If the text does not parse, regen keeps its previous value.
+        TextRegen.Text = TextRegen.Text.Replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
         Try
             regen = CType(TextRegen.Text, Double)
         Catch ex As Exception

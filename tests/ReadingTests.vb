@@ -43,6 +43,23 @@ Public Class ReadingTests
     End Sub
 
     <Fact>
+    Public Sub DotCultureReadsRecordsAndEntriesWithTheirDecimalPoint()
+        Dim culture = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Dim f = StartWith(1, 0, 0, 0, 0, 0, 0, 0)
+        Try
+            Ctl(Of TextBox)(f, "TextBoxLufdkorr").Text = "0.5"
+            Handler(f, "TextBoxLufdkorr_LostFocus")
+            Feed(f, "B 20.0 1000.00 100", "W 1 5.5 225 -64", "R 1 120 -66", "R 1 126 -66")
+            Assert.Equal({"20", "1000", "1012.2", "19.8", "1.2"}, {Text(f, "TextTempI"), Text(f, "TextLuftd"), Text(f, "TextLuftdRel"), Text(f, "TextWind"), Text(f, "TextRegen")})
+            Assert.Equal(1.2, CDbl(Field(f, "regen")))
+        Finally
+            f.Close()
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RainCounterOverflowCountsTheTipsAcrossIt()
         Dim f = StartWith(1, 0, 0, 0, 0, 0, 0, 0)
         Feed(f, "R 1 125 -66", "R 1 3 -66")

@@ -65,13 +65,16 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub TemperatureCorrectionOutsideRangeBecomesZero()
+    Public Sub TemperatureCorrectionOutsideRangeOrNotANumberBecomesZero()
         ClearRegistry()
         Registry.SetValue(Key, "TempKorr", "12")
         Dim f = Start()
         Dim box = Ctl(Of TextBox)(f, "TextBoxTempkorr")
         Assert.Equal("0", box.Text)
         box.Text = "-10,5"
+        Handler(f, "TextBoxTempkorr_LostFocus")
+        Assert.Equal("0", box.Text)
+        box.Text = "abc"
         Handler(f, "TextBoxTempkorr_LostFocus")
         Assert.Equal("0", box.Text)
         f.Close()
