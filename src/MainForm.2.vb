@@ -160,7 +160,8 @@ Partial Public Class MainForm
 
         Dim SerialPorts() As String = System.IO.Ports.SerialPort.GetPortNames
 
-        If SerialPorts.Count > 0 Then
+        ' An open port that is no longer listed was unplugged, even while other ports remain.
+        If SerialPorts.Count > 0 And (com1 Is Nothing OrElse SerialPorts.Contains(com1.PortName, StringComparer.OrdinalIgnoreCase)) Then
             ' The test does not depend on i, so the timer is started at most once per event, and
             ' only while no port is open.
             For i As Integer = 0 To SerialPorts.Length - 1
@@ -174,8 +175,8 @@ Partial Public Class MainForm
                 End If
             Next
         Else
-            ' The open port is closed only when no serial port at all remains; if other ports are
-            ' still present, com1 stays open.
+            ' The open port is closed when its own port is gone, so that the next event starts
+            ' TimerInit.
             If com1 IsNot Nothing Then
                 com1.Close()
                 com1 = Nothing

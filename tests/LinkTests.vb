@@ -66,6 +66,29 @@ Public Class LinkTests
     End Sub
 
     <Fact>
+    Public Sub PortThatGoesAwayWhileOthersRemainIsClosedAndOpenedWhenItComesBack()
+        ClearRegistry()
+        Registry.SetValue(Key, "COM", "/dev/ttyUSB3")
+        Using other As New StickRun("/dev/ttyUSB2")
+            Dim stick As New StickRun("/dev/ttyUSB3")
+            Dim f = Start()
+            Try
+                Assert.True(stick.Received("x180"), String.Join(" ", stick.Commands()))
+                Dim port = CType(Field(f, "com1"), SerialPort)
+                stick.Dispose()
+                Invoke(f, "SerialPortWatcherAssist")
+                Assert.False(port.IsOpen)
+                Using again As New StickRun("/dev/ttyUSB3")
+                    Invoke(f, "SerialPortWatcherAssist")
+                    Assert.True(again.Received("r", "o1", "m1", "t0", "f1", "b1", "x180"), String.Join(" ", again.Commands()))
+                End Using
+            Finally
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PortThatAppearsIsReportedByTheDeviceWatcher()
         ClearRegistry()
         Dim f = Start()
