@@ -368,6 +368,7 @@ Partial Public Class MainForm
                         ' the value divided by 4 goes through the thermistor conversion.
                         If (Lowbyte And 8) Then
                             Temp_A_F = Math.Round(((tempHi / 10) - 32) * 5 / 9, 1)
+                            Me.TextTempA.Text = Temp_A_F.ToString
                         Else
                             tempHi = tempHi / 4
                             Temp_A_C = Math.Round(calculate_thermistor_temp(tempHi), 1)

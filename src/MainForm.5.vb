@@ -69,6 +69,8 @@ Partial Public Class MainForm
 		' Now to calculate the Steinhart-Hart equation:
 		
 		Try 
+		' Double math does not throw, so a divider value that is not positive takes the fallback.
+		If Not R2 > 0 Then Return DEFAULT_SOIL_TEMP
 		' Steinhart-Hart form 1/T = A + B*ln(R2) gives Kelvin, and subtracting 273 turns it into
 		' Celsius.
 		calculate_thermistor_temp = 1 / (A + B * Math.Log(R2)) - 273
@@ -229,7 +231,12 @@ Partial Public Class MainForm
 					Message = com1.ReadLine
 					If Message.Length < 1 Then Exit While
 					If CheckBoxDebug.Checked = True Then writedebugFile(Message.Replace(Chr(13), "").Replace(Chr(10), ""))
-					decodeData(Message)
+					' A line that fails to decode is logged and skipped; the lines after it are still read.
+					Try
+						decodeData(Message)
+					Catch ex As Exception
+						If CheckBoxDebug.Checked = True Then writeDebugFile("Decode error: " & ex.Message)
+					End Try
 				End While
 			Catch
 			
