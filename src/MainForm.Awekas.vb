@@ -96,7 +96,7 @@ Partial Public Class MainForm
         InitializeComponent()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Dictionary.Add throws on a duplicate key, so these empty entries rely on Load running
         ' only once.
         AWBodenComboSource.Add("", "000")
@@ -202,7 +202,7 @@ Partial Public Class MainForm
         Dim datum As String = ""
         Dim uhrzeit As String = ""
         Dim CurrentDateAndTime As DateTime
-        Dim infotxt As String = ""
+        Dim bodenWert As String = ""
         Dim tmp As String
         CurrentDateAndTime = Now
         uhrzeit = Hour(CurrentDateAndTime) & ":" & Strings.Format(Minute(CurrentDateAndTime), "00")
@@ -210,16 +210,16 @@ Partial Public Class MainForm
         datum = Strings.Format(DateAndTime.Day(CurrentDateAndTime), "00") & "." & Strings.Format(Month(CurrentDateAndTime), "00") & "." & Year(CurrentDateAndTime)
         Dim webClient As New System.Net.WebClient
         Try
-            infotxt = ""
+            bodenWert = ""
             Dim i As Integer
-            Dim dummyIndizes As String = ComboBoxAWBodens.SelectedValue
+            Dim AWEKASBodenSensor As String = ComboBoxAWBodens.SelectedValue
 
             Dim sensor As Sensor
             For Each sensor In Zusatz
                 ' Every index below Zusatz.Count needs a matching ZusatzName control; if Find
                 ' returns nothing, the whole upload ends in the Catch.
-                If Me.Controls.Find("ZusatzName" & i, True).FirstOrDefault.Tag = dummyIndizes Then
-                    infotxt = Me.Controls.Find("ZusatzVal" & i, True).FirstOrDefault.Text
+                If Me.Controls.Find("ZusatzName" & i, True).FirstOrDefault.Tag = AWEKASBodenSensor Then
+                    bodenWert = Me.Controls.Find("ZusatzVal" & i, True).FirstOrDefault.Text
                     Exit For
                 End If
                 i += 1
@@ -233,7 +233,7 @@ Partial Public Class MainForm
             request &= datum & ";" & uhrzeit & ";" & TextTempA.Text & ";" & TextHumA.Text & ";"
             request &= TextLuftdRel.Text & ";" & regen.ToString & ";" & TextWind.Text & ";"
             request &= TextRicht.Text & ";" & ";" & ";" & ";" & ";" & ";" & TextBoxGust.Text & ";"
-            request &= TextSolar.Text & ";" & TextUV.Text & ";" & ";" & ";" & infotxt
+            request &= TextSolar.Text & ";" & TextUV.Text & ";" & ";" & ";" & bodenWert
             request &= ";" & TextRRate.Text & ";" & "StickB_" & ProgVersion
             url = url & request
             ' Note that we are using the DownloadString() method of the webClient 

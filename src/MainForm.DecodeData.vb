@@ -80,16 +80,16 @@ Partial Public Class MainForm
                 Dim tempkorr As Double
                 Dim lufdkorr As Double
                 Dim statHoehe As Double
-                Dim objektTemp As Double
+                Dim innenTemp As Double
                 Dim TempSensorc As Double
                 Dim p0 As Double
-                Dim ppa_Kofaktor As Double
-                Dim pluft As Double
-                Dim lufttemp As Double
+                Dim erdbeschleunigung As Double
+                Dim dampfdruck As Double
+                Dim nullpunkt_kelvin As Double
                 Dim gradient_lufttemp As Double
-                Dim molmasse_trockenluft As Double
-                Dim mol_gaskonst As Double
-                Dim so_steam_vap1 As Double
+                Dim gaskonst_trockenluft As Double
+                Dim dampfdruck_beiwert As Double
+                Dim saettigungsdampfdruck As Double
                 Dim rel_luftfeuchte As Double
                 Dim luftdwert As Double
                 'Textwerte einsetzen
@@ -106,7 +106,7 @@ Partial Public Class MainForm
                 TempITime = Now
                 'Berechnung relativer Luftdruck
                 p0 = Convert.ToDouble(wert2)
-                objektTemp = Convert.ToDouble(wert1)
+                innenTemp = Convert.ToDouble(wert1)
                 Try
                     statHoehe = Convert.ToDouble(TextBoxStatHoehe.Text)
                 Catch
@@ -120,25 +120,25 @@ Partial Public Class MainForm
                 If TextTempA.Text <> "" Then
                     TempSensorc = Convert.ToDouble(TextTempA.Text)
                 Else
-                    TempSensorc = objektTemp
+                    TempSensorc = innenTemp
                 End If
-                ppa_Kofaktor = 9.80665      'Erdbeschleunigung
+                erdbeschleunigung = 9.80665      'Erdbeschleunigung
                 gradient_lufttemp = 0.0065  'Temperaturgradient der Lufttemperatur (negativ über einer ideal ausgeglichenen Erdoberfläche)
-                molmasse_trockenluft = 287.06
-                lufttemp = 273.15           'kelvin
-                mol_gaskonst = 0.11
-                so_steam_vap1 = 6.11213  'absolute Luftfeuchtedruck / sattigungsdampfdruck
+                gaskonst_trockenluft = 287.06
+                nullpunkt_kelvin = 273.15           'kelvin
+                dampfdruck_beiwert = 0.11
+                saettigungsdampfdruck = 6.11213  'absolute Luftfeuchtedruck / sattigungsdampfdruck
                 rel_luftfeuchte = hum / 100
                 ' Sea-level pressure is computed only when the station pressure is above 800.
                 If p0 > 800 Then
                     ' Vapour pressure from hum. For example, with 50 % at 20 °C: 0.5 * 6.11213 *
                     ' exp(350.09 / 261.2) ≈ 11.7 hPa. Until a T record sets hum, this term is 0.
-                    pluft = (rel_luftfeuchte * so_steam_vap1) * Math.Exp((17.5043 * TempSensorc) / (241.2 + TempSensorc))       'pluft = absolute Luftfeuchtedruck?
+                    dampfdruck = (rel_luftfeuchte * saettigungsdampfdruck) * Math.Exp((17.5043 * TempSensorc) / (241.2 + TempSensorc))
                     ' The formula uses the outdoor temperature, or wert1 from the B record until a T
                     ' record has set it. For example, with p0 1000, height 100 m, 20 °C and hum 0:
                     ' 980.665 / (287.06 * 293.475) ≈ 0.01164, and exp gives ≈ 1.01171, so the result
                     ' is 1011.7 plus lufdkorr.
-                    luftdwert = Math.Round(p0 * Math.Exp(ppa_Kofaktor * statHoehe / (molmasse_trockenluft * (TempSensorc + lufttemp + mol_gaskonst * pluft + gradient_lufttemp * statHoehe / 2))) + lufdkorr, 1)
+                    luftdwert = Math.Round(p0 * Math.Exp(erdbeschleunigung * statHoehe / (gaskonst_trockenluft * (TempSensorc + nullpunkt_kelvin + dampfdruck_beiwert * dampfdruck + gradient_lufttemp * statHoehe / 2))) + lufdkorr, 1)
                     TextLuftdRel.Text = luftdwert.ToString
                 End If
             End If
@@ -155,12 +155,12 @@ Partial Public Class MainForm
                     Timer1.Start()
                     AddHandler Timer1.Tick, AddressOf Timer1Tick
                 End If
-                Dim zwert As Integer
+                Dim gustIndex As Integer
                 ' ArrayList.Add returns the new index. Inserting direction and time at that same
                 ' index keeps gust, gustdir and gustdate parallel.
-                zwert = gust.Add(windGesch)
-                gustdir.Insert(zwert, wert3)
-                gustdate.Insert(zwert, Now)
+                gustIndex = gust.Add(windGesch)
+                gustdir.Insert(gustIndex, wert3)
+                gustdate.Insert(gustIndex, Now)
                 displayGust()
                 TextWind.Text = windGesch.ToString
                 TextRicht.Text = wert3.ToString

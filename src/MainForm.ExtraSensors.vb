@@ -366,38 +366,38 @@ Partial Public Class MainForm
         ' sensors one row down. The default string comparison puts "1110" before "129".
         Dim sensorlistsort As IOrderedEnumerable(Of Sensor) = Zusatz.OrderBy(Function(c As Sensor) c.SensorSort)
         j = 0
-        For Each senso As Sensor In sensorlistsort
+        For Each sensor As Sensor In sensorlistsort
             ' There must be one row per sensor, named with suffixes 0 to Count - 1. A missing row
             ' leaves item Nothing, and the next line throws.
             Dim item As Control = Controls.Find("ZusatzName" & j, True).FirstOrDefault
             ' The box named in ZusatzSensorLocked keeps its text, so a refill does not overwrite a
             ' name while it is typed.
             If item.Name <> ZusatzSensorLocked Then
-                item.Text = senso.SensorName
+                item.Text = sensor.SensorName
             End If
             ' The Tag is reset every time because rows shift. The name box must carry the key of
             ' the sensor now shown in its row.
-            item.Tag = senso.SensorSort
+            item.Tag = sensor.SensorSort
             item = Controls.Find("ZusatzVal" & j, True).FirstOrDefault
-            item.Text = senso.SensorWert
+            item.Text = sensor.SensorWert
             item = Controls.Find("ZusatzEh" & j, True).FirstOrDefault
             ' Temperatures ("O", "T") show °C, leaf moisture shows no unit, and everything else
             ' shows cbar.
-            If senso.SensorArt = "O" Or senso.SensorArt = "T" Then
+            If sensor.SensorArt = "O" Or sensor.SensorArt = "T" Then
                 item.Text = "°C"
-            ElseIf senso.SensorArt = "L" Then
+            ElseIf sensor.SensorArt = "L" Then
                 item.Text = ""
             Else
                 item.Text = "cbar"
             End If
             item = Controls.Find("ZusatzTime" & j, True).FirstOrDefault
-            item.Text = senso.SensorTime
+            item.Text = sensor.SensorTime
             item = Controls.Find("ZusatzRF" & j, True).FirstOrDefault
-            item.Text = senso.SensorRF
+            item.Text = sensor.SensorRF
             item = Controls.Find("ZusatzdbLab" & j, True).FirstOrDefault
             item.Text = "dB"
             item = Controls.Find("ZusatzKanalLab" & j, True).FirstOrDefault
-            item.Text = "Kanal:" & senso.SensorKanal & " / Sensor:" & senso.SensorTransID
+            item.Text = "Kanal:" & sensor.SensorKanal & " / Sensor:" & sensor.SensorTransID
             j = j + 1
         Next
 

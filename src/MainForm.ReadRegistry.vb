@@ -17,7 +17,7 @@ Partial Public Class MainForm
         Dim regtick As New Date(1970, 1, 1)
         Dim pointer As Control
         Dim tmpstamp As Integer
-        Dim sp As TimeZone = TimeZone.CurrentTimeZone
+        Dim zeitzone As TimeZone = TimeZone.CurrentTimeZone
         Dim ts As TimeSpan
         Dim trans As Integer
         Dim txtCOM As Object
@@ -125,7 +125,7 @@ Partial Public Class MainForm
 
 
 
-        ts = sp.GetUtcOffset(DateTime.Now)
+        ts = zeitzone.GetUtcOffset(DateTime.Now)
         regtick = regtick.AddSeconds(regentickerstamp)
         regtick = regtick.Add(ts)
         ' Rain, ticker and rate are restored only when the date built from the saved stamp (seconds

@@ -81,11 +81,11 @@ Partial Public Class MainForm
 	End Function
 	
 	Private Sub recalculateGust
-		Dim timeSpan As DateTime = Now.AddMinutes(-5)
+		Dim grenze As DateTime = Now.AddMinutes(-5)
 		' Runs backwards so RemoveAt does not shift entries that are still to be visited.
 		For i As Integer = gustdate.Count - 1 To 0 Step -1
 			Dim d As DateTime = CDate(gustdate.Item(i))
-			If d <= timeSpan Then
+			If d <= grenze Then
 				Dim index As Integer = gustdate.IndexOf(d)
 				' gust, gustdir and gustdate are parallel lists, so the same index must be removed
 				' from all three to keep them aligned.
@@ -187,7 +187,7 @@ Partial Public Class MainForm
 			com1.WriteTimeout = 100
 			com1.ReadTimeout = 100
 			com1.BaudRate = 115200
-			AddHandler com1.DataReceived, AddressOf SerialPort1_DataReceived
+			AddHandler com1.DataReceived, AddressOf com1_DataReceived
 			com1.Write("r" & Chr(13))
 			TextDebug1.Text = "Initialisiere Meteostick"
 			If CheckBoxDebug.Checked = True Then
@@ -198,13 +198,13 @@ Partial Public Class MainForm
 		End If
 	End Sub
 	
-	Private Sub SerialPort1_DataReceived(
+	Private Sub com1_DataReceived(
 			ByVal sender As System.Object, _
 			ByVal e As System.IO.Ports.SerialDataReceivedEventArgs)
 		' DataReceived is raised off the UI thread, so reading and decoding are marshalled to the
 		' form's thread, where they can touch the controls.
 		Me.Invoke(
-				New MyDelegate(
+				New ReceiveTextDelegate(
 					Sub()
 						Call ReceiveText()
 					End Sub
@@ -213,15 +213,15 @@ Partial Public Class MainForm
 	End Sub
 	
 		Private Sub ReceiveText()
-		Dim Puffereintrge As Integer
+		Dim Puffereintraege As Integer
 		Try
 			' BytesToRead throws when the port is not open, which is treated here as nothing to
 			' read.
-			Puffereintrge = com1.BytesToRead
+			Puffereintraege = com1.BytesToRead
 		Catch
-			Puffereintrge = 0
+			Puffereintraege = 0
 		End Try
-		If Puffereintrge > 0 Then
+		If Puffereintraege > 0 Then
 			Dim Message As String
 			Dim loop1 As Boolean = True
 			Try

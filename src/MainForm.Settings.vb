@@ -432,7 +432,7 @@ Partial Public Class MainForm
             ' turned into a dot before it is appended; otherwise one value would split into two
             ' columns. A row holds date, time, indoor temperature, the 18 mapped slots and eight
             ' fixed values, 29 fields in all, matching the header.
-            Dim Semikolon As String = ","
+            Dim Trennzeichen As String = ","
             Dim csvZeile As String
             Dim ZWert As String
             ' Upper bound 18 gives 19 elements; index 0 stays unused so slot numbers match the
@@ -460,12 +460,12 @@ Partial Public Class MainForm
             Next
 
             ' alle Werte vorhanden, Daten schreiben
-            csvZeile = Now.ToShortDateString & Semikolon & Now.ToShortTimeString
+            csvZeile = Now.ToShortDateString & Trennzeichen & Now.ToShortTimeString
             ' Innentemp in die csv Datei schreiben
             If TextTempI.Text <> "" Then
-                csvZeile = csvZeile & Semikolon & TextTempI.Text.Replace(",", ".")
+                csvZeile = csvZeile & Trennzeichen & TextTempI.Text.Replace(",", ".")
             Else
-                csvZeile = csvZeile & Semikolon
+                csvZeile = csvZeile & Trennzeichen
             End If
 
             ' Zusatzsensoren
@@ -473,66 +473,66 @@ Partial Public Class MainForm
                 ' In Visual Basic an unset string compares equal to "", so a slot with no matching
                 ' sensor gives an empty field instead of failing on Replace.
                 If ZusatzWert(index) <> "" Then
-                    csvZeile = csvZeile & Semikolon & ZusatzWert(index).Replace(",", ".")
+                    csvZeile = csvZeile & Trennzeichen & ZusatzWert(index).Replace(",", ".")
                 Else
-                    csvZeile = csvZeile & Semikolon
+                    csvZeile = csvZeile & Trennzeichen
                 End If
             Next
 
             ' Luftdruck in die csv Datei schreiben
             If TextLuftd.Text <> "" Then
-                csvZeile = csvZeile & Semikolon & TextLuftd.Text.Replace(",", ".")
+                csvZeile = csvZeile & Trennzeichen & TextLuftd.Text.Replace(",", ".")
             Else
-                csvZeile = csvZeile & Semikolon
+                csvZeile = csvZeile & Trennzeichen
             End If
 
             ' Wind in die csv Datei schreiben
             If TextWind.Text <> "" Then
-                csvZeile = csvZeile & Semikolon & TextWind.Text.Replace(",", ".")
+                csvZeile = csvZeile & Trennzeichen & TextWind.Text.Replace(",", ".")
             Else
-                csvZeile = csvZeile & Semikolon
+                csvZeile = csvZeile & Trennzeichen
             End If
 
             ' Richtung in die csv Datei schreiben
             If TextRicht.Text <> "" Then
-                csvZeile = csvZeile & Semikolon & TextRicht.Text.Replace(",", ".")
+                csvZeile = csvZeile & Trennzeichen & TextRicht.Text.Replace(",", ".")
             Else
-                csvZeile = csvZeile & Semikolon
+                csvZeile = csvZeile & Trennzeichen
             End If
 
             ' UV in die csv Datei schreiben
             If TextUV.Text <> "" Then
-                csvZeile = csvZeile & Semikolon & TextUV.Text.Replace(",", ".")
+                csvZeile = csvZeile & Trennzeichen & TextUV.Text.Replace(",", ".")
             Else
-                csvZeile = csvZeile & Semikolon
+                csvZeile = csvZeile & Trennzeichen
             End If
 
             ' Solar in die csv Datei schreiben
             If TextSolar.Text <> "" Then
-                csvZeile = csvZeile & Semikolon & TextSolar.Text.Replace(",", ".")
+                csvZeile = csvZeile & Trennzeichen & TextSolar.Text.Replace(",", ".")
             Else
-                csvZeile = csvZeile & Semikolon
+                csvZeile = csvZeile & Trennzeichen
             End If
 
             ' Boe in die csv Datei schreiben
             If TextBoxGust.Text <> "" Then
-                csvZeile = csvZeile & Semikolon & TextBoxGust.Text.Replace(",", ".")
+                csvZeile = csvZeile & Trennzeichen & TextBoxGust.Text.Replace(",", ".")
             Else
-                csvZeile = csvZeile & Semikolon
+                csvZeile = csvZeile & Trennzeichen
             End If
 
             ' Luftdruck rel in die csv Datei schreiben
             If TextLuftdRel.Text <> "" Then
-                csvZeile = csvZeile & Semikolon & TextLuftdRel.Text.Replace(",", ".")
+                csvZeile = csvZeile & Trennzeichen & TextLuftdRel.Text.Replace(",", ".")
             Else
-                csvZeile = csvZeile & Semikolon
+                csvZeile = csvZeile & Trennzeichen
             End If
 
             ' Regen in die csv Datei schreiben
             If TextRegen.Text <> "" Then
-                csvZeile = csvZeile & Semikolon & TextRegen.Text.Replace(",", ".")
+                csvZeile = csvZeile & Trennzeichen & TextRegen.Text.Replace(",", ".")
             Else
-                csvZeile = csvZeile & Semikolon
+                csvZeile = csvZeile & Trennzeichen
             End If
 
             csvFile = TextBoxWSWINExportpfad.Text()

@@ -17,7 +17,7 @@ Partial Public Class MainForm
 #Region "Strukturen definieren"
 
     Delegate Sub SerialPortWatcherAssistDelegate()
-    Delegate Sub MyDelegate()
+    Delegate Sub ReceiveTextDelegate()
 
 #End Region
 
