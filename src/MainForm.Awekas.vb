@@ -265,7 +265,7 @@ Partial Public Class MainForm
                 request = "?val=" & TextBoxAWUser.Text & ";" & MD5StringHash(TextBoxAWpass.Text) & "&key=" & TextBoxAWfastlink.Text
                 url = url & request
                 Dim htmlResult As String = webClient.DownloadString(url)
-                Dim Index1 As String = htmlResult.IndexOf("invalid fastlink")
+                Dim Index1 As Integer = htmlResult.IndexOf("invalid fastlink")
                 If TextBoxAWfastlink.Text <> "" And Index1 >= 0 Then
                     Me.PictureBoxAWfastlinkstat.Image = My.Resources.errorico
                     ' 300000 ms is 5 minutes after a rejected fastlink; 30000 ms below is 30

@@ -100,13 +100,13 @@ Partial Public Class MainForm
                     tempkorr = 0
                 End Try
                 TextTempI.Text = (tempkorr + wert1).ToString
-                TextLuftd.Text = (wert2).ToString
+                TextLuftd.Text = wert2.ToString
                 TextTempITime.Text = Now.ToLongTimeString
                 TextOK.Text = tmpArray(3)
                 TempITime = Now
                 'Berechnung relativer Luftdruck
-                p0 = Convert.ToDouble(wert2)
-                innenTemp = Convert.ToDouble(wert1)
+                p0 = wert2
+                innenTemp = wert1
                 Try
                     statHoehe = Convert.ToDouble(TextBoxStatHoehe.Text)
                 Catch

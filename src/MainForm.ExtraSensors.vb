@@ -6,7 +6,6 @@ Imports System.Management
 
 Partial Public Class MainForm
     Inherits Form
-#Region "Rest"
 
 
     ''' <summary>
@@ -403,5 +402,4 @@ Partial Public Class MainForm
 
     End Sub
 
-#End Region
 End Class

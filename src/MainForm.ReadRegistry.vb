@@ -15,7 +15,6 @@ Partial Public Class MainForm
 
         Dim Namensbestandteil As String
         Dim regtick As New Date(1970, 1, 1)
-        Dim pointer As Control
         Dim tmpstamp As Integer
         Dim zeitzone As TimeZone = TimeZone.CurrentTimeZone
         Dim ts As TimeSpan
@@ -96,7 +95,6 @@ Partial Public Class MainForm
             ' Values WSWIN1 to WSWIN18 are stored at the same index in WSWINSensorSaved, so index
             ' 0 is never written here. A missing value converts to 0.
             Namensbestandteil = "WSWIN" & x
-            pointer = Controls.Find("ComboBoxWSWIN" & x, True).FirstOrDefault
             WSWINcheck = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\AWEKAS\Stickbridge", Namensbestandteil, Nothing)
             WSWINSensorSaved(x) = WSWINcheck
         Next

@@ -13,14 +13,12 @@ Partial Public Class MainForm
 	
 	Private Sub changeZusatzName(ByVal sender As Object, ByVal e As System.EventArgs)
 		ZusatzSensorLocked = ""
-		Dim ZusatzCount As Integer = Zusatz.Count
 		
 		For Each zus In Zusatz
 			' Sensors are matched by the box's Tag against SensorSort, and the rename is saved to
 			' the registry.
 			If sender.tag = zus.SensorSort Then
-				Dim index As String = Zusatz.IndexOf(zus)
-				Zusatz.Item(index).SensorName = sender.Text
+				zus.SensorName = sender.Text
 			End If
 		Next
 		saveRegistry
@@ -188,7 +186,7 @@ Partial Public Class MainForm
 			com1.ReadTimeout = 100
 			com1.BaudRate = 115200
 			AddHandler com1.DataReceived, AddressOf com1_DataReceived
-			com1.Write("r" & Chr(13))
+			com1.Write("r" & vbCr)
 			TextDebug1.Text = "Initialisiere Meteostick"
 			If CheckBoxDebug.Checked = True Then
 				writeDebugFile("COM init: " & com.ToString)
@@ -230,7 +228,7 @@ Partial Public Class MainForm
 				While loop1
 					Message = com1.ReadLine
 					If Message.Length < 1 Then Exit While
-					If CheckBoxDebug.Checked = True Then writedebugFile(Message.Replace(Chr(13), "").Replace(Chr(10), ""))
+					If CheckBoxDebug.Checked = True Then writedebugFile(Message.Replace(vbCr, "").Replace(vbLf, ""))
 					' A line that fails to decode is logged and skipped; the lines after it are still read.
 					Try
 						decodeData(Message)
@@ -251,12 +249,12 @@ Partial Public Class MainForm
 		' Stops the retry timer so InitCom does not open the port again once setup has begun.
 		Me.TimerInit.Enabled = False
 		TextDebug1.Text = "Konfiguriere Einstellungen"
-		com1.Write("o1" & Chr(13))
-		com1.Write("m" & funkModus & Chr(13))
-		com1.Write("t" & transmitters & Chr(13))
-		com1.Write("f1" & Chr(13))
-		com1.Write(funkBB & Chr(13))
-		com1.Write(funkRF & Chr(13))
+		com1.Write("o1" & vbCr)
+		com1.Write("m" & funkModus & vbCr)
+		com1.Write("t" & transmitters & vbCr)
+		com1.Write("f1" & vbCr)
+		com1.Write(funkBB & vbCr)
+		com1.Write(funkRF & vbCr)
 		If CheckBoxDebug.Checked = True Then
 			writeDebugFile("Set output: " & "m" & funkModus)
 			writeDebugFile("Set output: " & "t" & transmitters)
@@ -276,7 +274,7 @@ Partial Public Class MainForm
 		Dim rfM As Integer = ComboRFModus.SelectedIndex
 		funkModus = rfM
 		Try
-			com1.Write("m" & rfM & Chr(13))
+			com1.Write("m" & rfM & vbCr)
 		Catch ex As Exception
 		
 		End Try
@@ -312,7 +310,7 @@ Partial Public Class MainForm
 			transmitters += 128
 		End If
 		Try
-			com1.Write("t" & transmitters & Chr(13))
+			com1.Write("t" & transmitters & vbCr)
 		Catch ex As Exception
 		
 		End Try

@@ -438,12 +438,10 @@ Partial Public Class MainForm
             ' Upper bound 18 gives 19 elements; index 0 stays unused so slot numbers match the
             ' combo box names 1 to 18.
             Dim ZusatzWert(18) As String
-            Dim ZName As String
             Dim csvFile As String
             Dim csvEncoding As System.Text.Encoding
 
             For index As Integer = 1 To 18
-                ZName = "WSWIN" & index
                 ZWert = CType(CType(Me.Controls.Find("ComboBoxWSWIN" & index, True).FirstOrDefault, ComboBox).SelectedValue, String)
                 For Each elem As Sensor In Zusatz
                     ' The first sensor whose SensorSort equals the selected value wins; later
